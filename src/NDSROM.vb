@@ -28,7 +28,7 @@ Public Class NDSROM
     ''' yields fewer characters, and a missing file throws on open.
     ''' </summary>
     Public Shared Function GetCountryCode(ByVal Filename As String) As String
-        Dim RomFile As New FileStream(Filename, FileMode.Open)
+        Dim RomFile As New FileStream(Filename, FileMode.Open, FileAccess.Read)
         Dim br As New BinaryReader(RomFile)
         br.BaseStream.Position = &HC
         Dim CountryCode As String = Encoding.UTF8.GetString(br.ReadBytes(4))

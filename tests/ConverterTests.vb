@@ -45,6 +45,13 @@ Public Class ConverterTests
         Assert.Equal(512, SizeManager.Size(Labels(1)))
         Assert.Equal(SaveFormat.R4.Length, SizeManager.Size(Labels(7)))
         Assert.Equal(134217728, SizeManager.Size(Labels(15)))
+        Dim Culture = Globalization.CultureInfo.CurrentCulture
+        Try
+            Globalization.CultureInfo.CurrentCulture = New Globalization.CultureInfo("de-DE")
+            Assert.Equal(512, SizeManager.Size(Labels(1)))
+        Finally
+            Globalization.CultureInfo.CurrentCulture = Culture
+        End Try
     End Sub
 
     <Fact>
