@@ -9,8 +9,8 @@ Public Class NDSROM
         Get
             Return _key
         End Get
-        Set([value] As String)
-            _key = [value]
+        Set(value As String)
+            _key = value
         End Set
     End Property
 
@@ -18,8 +18,8 @@ Public Class NDSROM
         Get
             Return _name
         End Get
-        Set([value] As String)
-            _name = [value]
+        Set(value As String)
+            _name = value
         End Set
     End Property
 
