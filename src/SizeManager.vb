@@ -29,11 +29,11 @@ Public Class SizeManager
     ''' </summary>
     Public Shared Function Size(ByVal SizeString As String) As Integer
         If SizeString.StartsWith("Auto") Then Return 0
-        Dim SizeArray() As String = SizeString.Split(" ")
+        Dim SizeWords() As String = SizeString.Split(" ")
         ' Decimal keeps the fraction in "0.5", giving 0.5 × 1024 = 512 bytes, read with a dot
         ' whatever the culture.
-        Dim SizeValue As Decimal = Decimal.Parse(SizeArray(0), Globalization.CultureInfo.InvariantCulture)
-        Select Case SizeArray(1).Chars(0)
+        Dim SizeValue As Decimal = Decimal.Parse(SizeWords(0), Globalization.CultureInfo.InvariantCulture)
+        Select Case SizeWords(1).Chars(0)
             ' Bytes need no scaling. A unit letter other than K or M also leaves the value
             ' unscaled.
             Case "B"
